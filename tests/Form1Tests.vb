@@ -1,0 +1,62 @@
+' VRsky's jobs through Form1, as the program joins them: run one at a time, on a shown Form1.
+Public Class Form1Tests
+    <Fact>
+    Public Sub StartOpensForm1AndKeepsRunning()
+        Dim info As New ProcessStartInfo("mono", """" & GetType(Form1).Assembly.Location & """") With {
+            .UseShellExecute = False}
+        Using program = Process.Start(info)
+            Assert.False(program.WaitForExit(4000), "VRsky ended at once")
+            program.Kill()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImageReadsGpsAndDateTaken()
+        Using form = ShownForm()
+            ReadExif(form, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "gps.jpg"))
+            Assert.Equal("35.68950000", form.Controls("tbx_LatDD").Text)
+            Assert.Equal("35 41 22.20", form.Controls("tbx_LatDMS").Text)
+            Assert.Equal("139.69170000", form.Controls("tbx_LonDD").Text)
+            Assert.Equal("139 41 30.12", form.Controls("tbx_LonDMS").Text)
+            Assert.Equal("2024/05/06 10:11:12", form.Controls("tbx_DateTime").Text)
+
+            ' Without the tags the coordinates stay 0 and there is no date.
+            Dim plain = Path.Combine(NewFolder(), "plain.jpg")
+            MakePhoto(plain, 100)
+            ReadExif(form, plain)
+            Assert.Equal(".00000000", form.Controls("tbx_LatDD").Text)
+            Assert.Equal("0 00 00.00", form.Controls("tbx_LonDMS").Text)
+            Assert.Equal("", form.Controls("tbx_DateTime").Text)
+        End Using
+    End Sub
+
+    Private Shared Function ShownForm() As Form1
+        Dim form As New Form1()
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    Private Shared Sub ReadExif(form As Form1, photo As String)
+        GetType(Form1).GetMethod("getExif", Reflection.BindingFlags.NonPublic Or
+                                 Reflection.BindingFlags.Instance).Invoke(form, {photo})
+    End Sub
+
+    Private Shared Function NewFolder() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "vrsky-" & Guid.NewGuid().ToString("N"))).FullName
+    End Function
+
+    ' A 400 x 200 equirectangular photo: bright (V 250) sky down to brightRows, dark (V 30)
+    ' below, and bands of rows 20 high from row 40 down, at the given Vs.
+    Private Shared Sub MakePhoto(photo As String, brightRows As Integer, ParamArray bandVs As Integer())
+        Using image As New Bitmap(400, 200), g = Graphics.FromImage(image)
+            g.Clear(Color.FromArgb(30, 30, 30))
+            g.FillRectangle(New SolidBrush(Color.FromArgb(250, 250, 250)), 0, 0, 400, brightRows)
+            For band = 0 To bandVs.Length - 1
+                Dim v = bandVs(band)
+                g.FillRectangle(New SolidBrush(Color.FromArgb(v, v, v)), 0, 40 + 20 * band, 400, 20)
+            Next
+            image.Save(photo, Imaging.ImageFormat.Jpeg)
+        End Using
+    End Sub
+End Class
