@@ -1,4 +1,5 @@
-' VRsky's jobs through Form1, as the program joins them: run one at a time, on a shown Form1.
+' VRsky's jobs through Form1, as the program joins them: run one at a time, on a shown Form1,
+' with USERPROFILE and LD_PRELOAD set to the stand-ins of stubs/ (test.sh).
 Public Class Form1Tests
     <Fact>
     Public Sub StartOpensForm1AndKeepsRunning()
@@ -27,6 +28,44 @@ Public Class Form1Tests
             Assert.Equal(".00000000", form.Controls("tbx_LatDD").Text)
             Assert.Equal("0 00 00.00", form.Controls("tbx_LonDMS").Text)
             Assert.Equal("", form.Controls("tbx_DateTime").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SkyPhotoShowsFourPicturesAndCleansUp()
+        Dim folder = NewFolder()
+        Dim photo = Path.Combine(folder, "band.jpg")
+        ' In the sky, rows 40 to 60 at V 210, between the low V (193) and V (224), and rows 60
+        ' to 80 at V 232, between V and the high V (239).
+        MakePhoto(photo, 100, 210, 232)
+        Using form = ShownForm()
+            form.Controls("tbx_image").Text = photo
+            Dim keep = CType(form.Controls("chk_keep"), CheckBox)
+            keep.Checked = False
+            CType(form.Controls("cbn_clip"), Button).PerformClick()
+            For Each name In {"pbx_sky", "pbx_thre", "pbx_high", "pbx_low"}
+                Assert.NotNull(CType(form.Controls(name), PictureBox).Image)
+            Next
+            Assert.Equal("参考画像　V=239", form.Controls("lbl_Vhigh").Text)
+            Assert.Equal("参考画像　V=193", form.Controls("lbl_Vlow").Text)
+            Assert.False(File.Exists(Path.Combine(folder, "extract.bat")))
+            Assert.False(Directory.Exists(Path.Combine(folder, "tmpfiles")))
+
+            keep.Checked = True
+            CType(form.Controls("cbn_clip"), Button).PerformClick()
+        End Using
+        Dim results = Path.Combine(folder, "tmpfiles", "band")
+        Using sky As New Bitmap(results & "_sky.jpg"), thre As New Bitmap(results & "_thre.jpg"),
+              high As New Bitmap(results & "_high.jpg"), low As New Bitmap(results & "_low.jpg")
+            Assert.Equal(New Size(200, 200), sky.Size)
+            ' The zenith at the centre is sky; the corners lie outside the circle.
+            Assert.True(sky.GetPixel(100, 100).G > 230 AndAlso thre.GetPixel(100, 100).G > 128)
+            Assert.True(sky.GetPixel(0, 0).G < 30 AndAlso thre.GetPixel(199, 199).G < 128)
+            ' 50 pixels above the centre: 45° from the zenith, row 50 of the photo, in the band.
+            Assert.True(low.GetPixel(100, 50).G > 128)
+            Assert.True(thre.GetPixel(100, 50).G < 128 AndAlso high.GetPixel(100, 50).G < 128)
+            ' 70 pixels above it, in the band at V 232.
+            Assert.True(thre.GetPixel(100, 30).G > 128 AndAlso high.GetPixel(100, 30).G < 128)
         End Using
     End Sub
 
