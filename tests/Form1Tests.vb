@@ -69,6 +69,35 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EvaluationWritesARowAPhoto()
+        Dim folder = NewFolder()
+        MakePhoto(Path.Combine(folder, "a.jpg"), 100)
+        ' Bright only up to 45° from the zenith: the circle of half the radius.
+        MakePhoto(Path.Combine(folder, "b.JPEG"), 50)
+        File.WriteAllText(Path.Combine(folder, "notes.txt"), "no photo")
+        Using form = ShownForm(), closer As New Timer With {.Interval = 300}
+            form.Controls("tbx_image").Text = Path.Combine(folder, "a.jpg")
+            CType(form.Controls("chk_keep"), CheckBox).Checked = False
+            AddHandler closer.Tick,
+                Sub()
+                    For Each message In Application.OpenForms.Cast(Of Form).ToArray()
+                        If message IsNot form Then message.Close()
+                    Next
+                End Sub
+            closer.Start()
+            CType(form.Controls("cbn_execute"), Button).PerformClick()
+        End Using
+        Dim rows = File.ReadAllLines(Path.Combine(folder, "SVauto.csv"))
+        Assert.Equal(3, rows.Length)
+        Assert.Equal("file,V,sky_ratio", rows(0))
+        Assert.StartsWith("a.jpg,224,", rows(1))
+        Assert.InRange(Double.Parse(rows(1).Split(","c)(2)), 0.95, 1.0)
+        Assert.StartsWith("b.JPEG,224,", rows(2))
+        Assert.InRange(Double.Parse(rows(2).Split(","c)(2)), 0.23, 0.27)
+        Assert.False(Directory.Exists(Path.Combine(folder, "tmpfiles")))
+    End Sub
+
     Private Shared Function ShownForm() As Form1
         Dim form As New Form1()
         form.Show()
