@@ -141,9 +141,9 @@ Public Class Form1
             My.Computer.FileSystem.CreateDirectory(workingFolderpath)
         End If
         ' Result files are looked up as this path plus the _sky, _thre, _high and _low suffixes.
-        ' The base name is the text before the first dot.
+        ' The base name is the file name up to its first dot.
         Dim imageFilepath As String = My.Computer.FileSystem.CombinePath(workingFolderpath,
-                                                                         My.Computer.FileSystem.GetName(ImageName.Split(".")(0)))
+                                                                         My.Computer.FileSystem.GetName(ImageName).Split(".")(0))
 
         'あまり欲張ると明度一覧に白く飛んだ空(V=255)が入ってしまう
         '木の枝が見える程度の値にしないと

@@ -33,7 +33,8 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub SkyPhotoShowsFourPicturesAndCleansUp()
-        Dim folder = NewFolder()
+        ' A dot in the folder's name: the results are named after the file name alone.
+        Dim folder = Directory.CreateDirectory(Path.Combine(NewFolder(), "2024.05")).FullName
         Dim photo = Path.Combine(folder, "band.jpg")
         ' In the sky, rows 40 to 60 at V 210, between the low V (193) and V (224), and rows 60
         ' to 80 at V 232, between V and the high V (239).
