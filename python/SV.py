@@ -22,7 +22,7 @@ def sky_photo(photo):
     r = np.hypot(dx, dy)
     inside = r < radius
     # The radius runs from the zenith to the horizon as the rows run from 0 to height / 2.
-    rows = r.astype(int) % height
+    rows = r.astype(int)
     cols = (np.degrees(np.arctan2(dx, -dy)) % 360 / 360 * width).astype(int) % width
     sky = photo[rows, cols]
     sky[~inside] = 0
