@@ -65,7 +65,7 @@ Public Class Form1Tests
             ' 50 pixels above the centre: 45° from the zenith, row 50 of the photo, in the band.
             Assert.True(low.GetPixel(100, 50).G > 128)
             Assert.True(thre.GetPixel(100, 50).G < 128 AndAlso high.GetPixel(100, 50).G < 128)
-            ' 70 pixels above it, in the band at V 232.
+            ' 70 pixels above the centre, row 70 of the photo, in the band at V 232.
             Assert.True(thre.GetPixel(100, 30).G > 128 AndAlso high.GetPixel(100, 30).G < 128)
         End Using
     End Sub
