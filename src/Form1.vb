@@ -219,10 +219,12 @@ Public Class Form1
 
     Public Shared Function CreateImage(filename As String) As Image
 
-        ' The stream is closed here, so no handle is left on the file and the working folder can
-        ' be deleted right after display.
+        ' The file is copied into memory and closed here, so no handle is left on it and the
+        ' working folder can be deleted right after display; the image keeps reading the copy.
         Dim fs As New FileStream(filename, FileMode.Open, FileAccess.Read)
-        Dim img As Image = Image.FromStream(fs)
+        Dim ms As New MemoryStream()
+        fs.CopyTo(ms)
+        Dim img As Image = Image.FromStream(ms)
         'ファイルを閉じる
         fs.Close()
 
