@@ -22,6 +22,7 @@ Public Class Form1
             FName = OpenFileDialog1.FileName
             ' Image.FromFile keeps the chosen photo open for as long as this image lives.
             Dim VRimage As Image = Image.FromFile(FName)
+            If pbx_VR.Image IsNot Nothing Then pbx_VR.Image.Dispose()
             pbx_VR.Image = VRimage
             tbx_image.Text = FName
             getExif(FName)
@@ -166,6 +167,7 @@ Public Class Form1
             })
         '終了を待つ
         p.WaitForExit()
+        p.Dispose()
 
         '結果を表示
         pbx_sky.Image = CreateImage(imageFilepath & "_sky.jpg")
@@ -175,9 +177,8 @@ Public Class Form1
         ' With the default V=224, high = Int((255-224)*0.5+224) = Int(239.5) = 239, halfway
         ' between V and 255.
         lbl_Vhigh.Text = "参考画像　V=" & Int((255 - tmpV) * 0.5 + tmpV).ToString("###")
-        ' Low mirrors the gap below V and is clamped at 0: 224-(255-224) = 193. A result of 0
-        ' shows no digit, because "###" prints nothing for zero.
-        lbl_Vlow.Text = "参考画像　V=" & Int(Math.Max(tmpV - (255 - tmpV), 0)).ToString("###")
+        ' Low mirrors the gap below V and is clamped at 0: 224-(255-224) = 193.
+        lbl_Vlow.Text = "参考画像　V=" & Int(Math.Max(tmpV - (255 - tmpV), 0)).ToString("0")
 
         '後始末
         My.Computer.FileSystem.DeleteFile(m_batFile)
@@ -255,6 +256,7 @@ Public Class Form1
             .UseShellExecute = False
             })
         p.WaitForExit()
+        p.Dispose()
 
         '後始末
         If chk_keep.Checked = False Then
