@@ -14,5 +14,6 @@ fi
 gcc -shared -fPIC -O2 -DCMD="\"$PWD/stubs/cmd\"" -o stubs/batstart.so stubs/batstart.c
 dotnet build tests/VRsky.Tests.vbproj
 runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3" -path '*/tools/net48/xunit.console.exe')
-xvfb-run -a -s "-screen 0 1280x800x24" env USERPROFILE="$PWD/stubs/home" LD_PRELOAD="$PWD/stubs/batstart.so" \
+# -noreset: else Xvfb resets when its last client leaves, and a client that connects meanwhile fails.
+xvfb-run -a -s "-screen 0 1280x800x24 -noreset" env USERPROFILE="$PWD/stubs/home" LD_PRELOAD="$PWD/stubs/batstart.so" \
     mono "$runner" tests/bin/Debug/net48/VRsky.Tests.dll -parallel none -noshadow
