@@ -155,13 +155,13 @@ Public Class Form1
         Dim commandLine = """" & ImageName.Replace("""", "") & """" & " " & tmpV
         ' Quotes are removed from the path first so the quoting around it stays intact.
         ' extract.bat is overwritten beside the image.
-        Dim args As String = createBatchFile("SV.py", commandLine)
+        Dim batFile As String = createBatchFile("SV.py", commandLine)
         ' The UI thread blocks until the script exits, so the result files must exist by the time
         ' they are read below.
         Dim p As System.Diagnostics.Process =
             System.Diagnostics.Process.Start(
             New System.Diagnostics.ProcessStartInfo() With {
-            .FileName = args,
+            .FileName = batFile,
             .CreateNoWindow = True,
             .UseShellExecute = False
             })
@@ -248,10 +248,10 @@ Public Class Form1
         Dim tmpV As Integer = Convert.ToInt32(NUD_lowV.Value)
         ' The folder run passes the image's folder instead of a single file.
         Dim commandLine = """" & parentFolderpath.Replace("""", "") & """" & " " & tmpV
-        Dim args As String = createBatchFile("SVauto.py", commandLine)
+        Dim batFile As String = createBatchFile("SVauto.py", commandLine)
         Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(
             New System.Diagnostics.ProcessStartInfo() With {
-            .FileName = args,
+            .FileName = batFile,
             .CreateNoWindow = False,
             .UseShellExecute = False
             })
