@@ -53,14 +53,11 @@ Public Class Form1
     End Sub
 
     Private Function dd2dms(DD As Double) As String
-        Dim tmp As String
         ' For 35.6895: d=35, m=Int(41.37)=41, s=(41.37-41)*60=22.20, giving "35 41 22.20".
         Dim d As Integer = CInt(Int(DD))
         Dim m As Integer = CInt(Int(60 * (DD - d)))
         Dim s = Format((((DD - d) * 60) - m) * 60, "00.00")
-        tmp = d & " " & m.ToString("00") & " " & s
-
-        dd2dms = tmp
+        dd2dms = d & " " & m.ToString("00") & " " & s
     End Function
 
 
